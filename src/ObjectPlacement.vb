@@ -140,6 +140,19 @@ Public Class ObjectPlacement
             Timer1.Enabled = False
         End If
     End Sub
+    Private Sub fsx_simconnect_OnRecvSimobjectDataBytype(ByVal sender As SimConnect, ByVal data As SIMCONNECT_RECV_SIMOBJECT_DATA_BYTYPE) 'this handles the data reply
+        Dim location As AircraftLocation = data.dwData(0)
+        aircraft = location.title
+        Lat = location.latitude
+        Lon = location.longitude
+        alt = location.altitude
+        Pch = location.Pitch
+        Bk = location.Bank
+        Head = location.Heading
+        OnGr = location.OnGround
+        Airsp = location.Airspeed
+        Test.Text = aircraft & Environment.NewLine & "Lat: " & Lat & Environment.NewLine & "Lon: " & Lon & Environment.NewLine & "Alt: " & alt
+    End Sub
     ' *******************************************************************************************************************
     'this is to make sure we close the connection and unhook the even hadler when we exit the form
     Private Sub Form1_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
