@@ -107,8 +107,8 @@ Public Class ObjectPlacement
         fsx_simconnect.AddToDataDefinition(StructDefinitions.Location, "Plane Altitude", "feet", SIMCONNECT_DATATYPE.FLOAT64, 0.0F, 3)
         fsx_simconnect.AddToDataDefinition(StructDefinitions.Location, "PLANE PITCH DEGREES", "Radians", SIMCONNECT_DATATYPE.FLOAT64, 0.0F, 4)
         fsx_simconnect.AddToDataDefinition(StructDefinitions.Location, "PLANE BANK DEGREES", "Radians", SIMCONNECT_DATATYPE.FLOAT64, 0.0F, 5)
-        fsx_simconnect.AddToDataDefinition(StructDefinitions.Location, "PLANE HEADING DEGREES TRUE", "Radians", SIMCONNECT_DATATYPE.INT32, 0.0F, 6)
-        fsx_simconnect.AddToDataDefinition(StructDefinitions.Location, "SIM ON GROUND", "Bool", SIMCONNECT_DATATYPE.FLOAT64, 0.0F, 7)
+        fsx_simconnect.AddToDataDefinition(StructDefinitions.Location, "PLANE HEADING DEGREES TRUE", "Radians", SIMCONNECT_DATATYPE.FLOAT64, 0.0F, 6)
+        fsx_simconnect.AddToDataDefinition(StructDefinitions.Location, "SIM ON GROUND", "Bool", SIMCONNECT_DATATYPE.INT32, 0.0F, 7)
         fsx_simconnect.AddToDataDefinition(StructDefinitions.Location, "AIRSPEED INDICATED", "Knots", SIMCONNECT_DATATYPE.INT32, 0.0F, 8)
         ' catch a simobject data request
         AddHandler fsx_simconnect.OnRecvSimobjectDataBytype, AddressOf fsx_simconnect_OnRecvSimobjectDataBytype
