@@ -166,6 +166,5 @@ Public Class SimConnect
 
     Public Sub Dispose() Implements IDisposable.Dispose
         closed = True
-        replies.Clear()
     End Sub
 End Class
