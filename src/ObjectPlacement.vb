@@ -384,6 +384,10 @@ Public Class ObjectPlacement
         Dim InitPosition As New SIMCONNECT_DATA_INITPOSITION
         Dim strcs As String 'this is the Sim Object eg Cessna 172...
         Dim iobjrequest As String 'Name to be assigned to the object in FSX
+        If fsx_simconnect Is Nothing Then  ' not connected, as the Load button checks
+            MessageBox.Show("Please connect to Simconnect")
+            Exit Sub
+        End If
         ' strName is built before the increment and iobjrequest after it, so both end in the same
         ' number. The third click gives suffix 3.
         Dim strName As String = "Redwing" & intBtnClkCount + 1
@@ -409,9 +413,9 @@ Public Class ObjectPlacement
         InitPosition.Heading = MaskedTextBox1.Text
         ' OnGround 0 creates the aircraft in the air, using the user's pitch, bank and altitude.
         InitPosition.OnGround = 0
-        ' The new aircraft starts 10 knots slower than the last indicated airspeed read. For
-        ' example, 120 knots read gives 110.
-        InitPosition.Airspeed = Airsp - 10
+        ' The new aircraft starts 10 knots slower than the last indicated airspeed read, and at 0
+        ' below 10 knots, as the field is unsigned. For example, 120 knots read gives 110.
+        InitPosition.Airspeed = Math.Max(Airsp - 10, 0)
         fsx_simconnect.AICreateNonATCAircraft(strcs, iobjrequest, InitPosition, Requests.Request1)
     End Sub
 #End Region

@@ -37,7 +37,7 @@ Public Structure SIMCONNECT_DATA_INITPOSITION
     Public Bank As Double
     Public Heading As Double
     Public OnGround As Integer
-    Public Airspeed As Integer
+    Public Airspeed As UInteger
 End Structure
 
 Public Class SimConnect

@@ -57,6 +57,11 @@ Public Class ObjectPlacementTests
         GetType(Timer).GetMethod("OnTick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form.Timer1, New Object() {EventArgs.Empty})
     End Sub
 
+    ' Button3 is hidden, so it is clicked through OnClick.
+    Private Sub ClickAIButton()
+        GetType(Button).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form.Button3, New Object() {EventArgs.Empty})
+    End Sub
+
     ' Sets a simulation variable in the simulator's file; Nothing removes it.
     Private Sub SetSimvar(ByVal name As String, ByVal value As String)
         Dim lines As List(Of String) = File.ReadAllLines(simvars).Where(Function(l) Not l.StartsWith(name & "=")).ToList()
@@ -177,8 +182,20 @@ Public Class ObjectPlacementTests
         ConnectAndRead()
         form.ListBox1.SelectedIndex = 0
         form.ComboBox1.SelectedItem = "Piper Cub"
-        GetType(Button).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form.Button3, New Object() {EventArgs.Empty})
+        ClickAIButton()
         Assert.Equal("Created ""Piper Cub"" Redwing1 at 47.4502, -122.3088, 433 ft heading 90 pitch 2.5 bank -10 on ground 0 airspeed 110", output.ToString().Trim())
+        SetSimvar("AIRSPEED INDICATED", "0")
+        Tick()
+        WaitFor(Function() form.Test.Text.Contains("Cessna Skyhawk 172SP Paint1"))
+        ClickAIButton()
+        Assert.EndsWith("Redwing2 at 47.4502, -122.3088, 433 ft heading 90 pitch 2.5 bank -10 on ground 0 airspeed 0", output.ToString().Trim())
+    End Sub
+
+    <Fact>
+    Public Sub AIAircraft_NotConnected_AsksToConnect()
+        Start()
+        ClickAIButton()
+        Assert.Equal("Please connect to Simconnect", notices.Last())
     End Sub
 
     <Fact>
