@@ -243,7 +243,7 @@ Public Class ObjectPlacement
             End Try
         Else
             Dim InitPosition As SIMCONNECT_DATA_INITPOSITION = New SIMCONNECT_DATA_INITPOSITION()
-            Dim strObjectName As String 'name of object to be placed
+            Dim strObjectName As String = "" 'name of object to be placed
             ' The position comes from the last data reply. Before the first reply these fields are
             ' still 0.
             InitPosition.Altitude = alt
@@ -382,7 +382,7 @@ Public Class ObjectPlacement
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         'Only works for Sim Obejects
         Dim InitPosition As New SIMCONNECT_DATA_INITPOSITION
-        Dim strcs As String 'this is the Sim Object eg Cessna 172...
+        Dim strcs As String = "" 'this is the Sim Object eg Cessna 172...
         Dim iobjrequest As String 'Name to be assigned to the object in FSX
         If fsx_simconnect Is Nothing Then  ' not connected, as the Load button checks
             MessageBox.Show("Please connect to Simconnect")
