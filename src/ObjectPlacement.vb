@@ -155,7 +155,7 @@ Public Class ObjectPlacement
     End Sub
     ' *******************************************************************************************************************
     'this is to make sure we close the connection and unhook the even hadler when we exit the form
-    Private Sub Form1_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub ObjectPlacement_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
         ' This is also reached when Timer1 closes the form at the time limit, so the connection is
         ' released then too.
         CloseConnection()
@@ -382,13 +382,13 @@ Public Class ObjectPlacement
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         'Only works for Sim Obejects
         Dim InitPosition As New SIMCONNECT_DATA_INITPOSITION
-        Dim strcs As String = "" 'this is the Sim Object eg Cessna 172...
-        Dim iobjrequest As String 'Name to be assigned to the object in FSX
+        Dim strObjectName As String = "" 'this is the Sim Object eg Cessna 172...
+        Dim strTailNumber As String 'Name to be assigned to the object in FSX
         If fsx_simconnect Is Nothing Then  ' not connected, as the Load button checks
             MessageBox.Show("Please connect to Simconnect")
             Exit Sub
         End If
-        ' strName is built before the increment and iobjrequest after it, so both end in the same
+        ' strName is built before the increment and strTailNumber after it, so both end in the same
         ' number. The third click gives suffix 3.
         Dim strName As String = "Redwing" & intBtnClkCount + 1
         Label2.Text = 0
@@ -397,9 +397,9 @@ Public Class ObjectPlacement
         Test.Text = strName
         Timer2.Enabled = True
         If ComboBox1.Visible = True Then 'use selected aircraft type
-            strcs = ComboBox1.Text
+            strObjectName = ComboBox1.Text
         ElseIf ComboBox2.Visible = True Then 'use selected helicopter type
-            strcs = ComboBox2.Text
+            strObjectName = ComboBox2.Text
         End If
         InitPosition.Altitude = alt
         InitPosition.Latitude = Lat
@@ -409,14 +409,14 @@ Public Class ObjectPlacement
         If MaskedTextBox1.Text = "" Then
             MaskedTextBox1.Text = "090"
         End If
-        iobjrequest = "Redwing" & Label2.Text
+        strTailNumber = "Redwing" & Label2.Text
         InitPosition.Heading = MaskedTextBox1.Text
         ' OnGround 0 creates the aircraft in the air, using the user's pitch, bank and altitude.
         InitPosition.OnGround = 0
         ' The new aircraft starts 10 knots slower than the last indicated airspeed read, and at 0
         ' below 10 knots, as the field is unsigned. For example, 120 knots read gives 110.
         InitPosition.Airspeed = Math.Max(Airsp - 10, 0)
-        fsx_simconnect.AICreateNonATCAircraft(strcs, iobjrequest, InitPosition, Requests.Request1)
+        fsx_simconnect.AICreateNonATCAircraft(strObjectName, strTailNumber, InitPosition, Requests.Request1)
     End Sub
 #End Region
 #Region "Case Studies Button"
