@@ -74,7 +74,7 @@ Public Class ObjectPlacement
             Try
                 ' The constructor throws when the simulator is not running, and the Catch below
                 ' reports that. The form's handle is the target for WM_USER_SIMCONNECT.
-                fsx_simconnect = New SimConnect(" Object Placement", CType(Me, Control).Handle, WM_USER_SIMCONNECT, Nothing, 0)
+                fsx_simconnect = New SimConnect(" Object Placement", Me.Handle, WM_USER_SIMCONNECT, Nothing, 0)
                 initDataRequest()
                 DisplayText("Connection request sent ...")
                 SetButtons(False, True, True)
